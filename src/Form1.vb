@@ -964,8 +964,6 @@ L0:
         Dim k As Integer
         Dim c As String
         Dim d As String
-        ' keyFname is shared by every sort button except Last Name, so a click on any of them
-        ' flips the direction used by the next one.
         If keyFname = 0 Then
             keyFname = 1
         Else
@@ -1016,10 +1014,10 @@ L0:
         Dim k As Integer
         Dim c As String
         Dim d As String
-        If keyFname = 0 Then
-            keyFname = 1
+        If keySchool = 0 Then
+            keySchool = 1
         Else
-            keyFname = 0
+            keySchool = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1030,7 +1028,7 @@ L0:
             For j = i + 1 To n
                 c = Mid(strEvent(i), 51, 3)
                 d = Mid(strEvent(j), 51, 3)
-                If keyFname = 1 Then
+                If keySchool = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
@@ -1065,10 +1063,10 @@ L0:
         Dim k As Integer
         Dim c As String
         Dim d As String
-        If keyFname = 0 Then
-            keyFname = 1
+        If keyGrade = 0 Then
+            keyGrade = 1
         Else
-            keyFname = 0
+            keyGrade = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1079,7 +1077,7 @@ L0:
             For j = i + 1 To n
                 c = Mid(strEvent(i), 55, 1)
                 d = Mid(strEvent(j), 55, 1)
-                If keyFname = 1 Then
+                If keyGrade = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
@@ -1114,10 +1112,10 @@ L0:
         Dim k As Integer
         Dim c As Integer
         Dim d As Integer
-        If keyFname = 0 Then
-            keyFname = 1
+        If keyID = 0 Then
+            keyID = 1
         Else
-            keyFname = 0
+            keyID = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1130,7 +1128,7 @@ L0:
                 ' "1000". Players added by hand all have ID 0 and rating 0.
                 c = Val(Mid(strEvent(i), 58, 4))
                 d = Val(Mid(strEvent(j), 58, 4))
-                If keyFname = 1 Then
+                If keyID = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
@@ -1166,10 +1164,10 @@ L0:
         Dim k As Integer
         Dim c As Integer
         Dim d As Integer
-        If keyFname = 0 Then
-            keyFname = 1
+        If keyRate = 0 Then
+            keyRate = 1
         Else
-            keyFname = 0
+            keyRate = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1180,7 +1178,7 @@ L0:
             For j = i + 1 To n
                 c = Val(Mid(strEvent(i), 64, 4))
                 d = Val(Mid(strEvent(j), 64, 4))
-                If keyFname = 1 Then
+                If keyRate = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
@@ -1216,10 +1214,10 @@ L0:
         Dim k As Integer
         Dim c As Integer
         Dim d As Integer
-        If keyFname = 0 Then
-            keyFname = 1
+        If keySection = 0 Then
+            keySection = 1
         Else
-            keyFname = 0
+            keySection = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1230,7 +1228,7 @@ L0:
             For j = i + 1 To n
                 c = Val(Mid(strEvent(i), 73, 1))
                 d = Val(Mid(strEvent(j), 73, 1))
-                If keyFname = 1 Then
+                If keySection = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
@@ -1265,10 +1263,10 @@ L0:
         Dim k As Integer
         Dim c As String
         Dim d As String
-        If keyFname = 0 Then
-            keyFname = 1
+        If keyIn = 0 Then
+            keyIn = 1
         Else
-            keyFname = 0
+            keyIn = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1281,7 +1279,7 @@ L0:
                 ' not yet checked in first.
                 c = Mid(strEvent(i), 79, 1)
                 d = Mid(strEvent(j), 79, 1)
-                If keyFname = 1 Then
+                If keyIn = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
@@ -1316,10 +1314,10 @@ L0:
         Dim k As Integer
         Dim c As String
         Dim d As String
-        If keyFname = 0 Then
-            keyFname = 1
+        If keyPaid = 0 Then
+            keyPaid = 1
         Else
-            keyFname = 0
+            keyPaid = 0
         End If
         n = ListBox2.Items.Count
         If n = 0 Then Exit Sub
@@ -1330,7 +1328,7 @@ L0:
             For j = i + 1 To n
                 c = Mid(strEvent(i), 85, 1)
                 d = Mid(strEvent(j), 85, 1)
-                If keyFname = 1 Then
+                If keyPaid = 1 Then
                     If c > d Then
                         strhold = strEvent(i)
                         strEvent(i) = strEvent(j)
