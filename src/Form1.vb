@@ -709,10 +709,10 @@ L0:
                         strLname = Mid(ListBox2.Items(i - 1), 1, 25)
                         strFname = Mid(ListBox2.Items(i - 1), 26, 25)
                         strName = Trim(strLname) & ", " & Trim(strFname)
-                        ' Names of 23 characters or more are cut to 23, and shorter ones are
+                        ' Names of 23 characters or more are cut to 22, and shorter ones are
                         ' padded to 22. Example: "DOE, JANE" has 9 characters and gets 13 spaces.
                         If Len(strName) >= 23 Then
-                            strName = Mid(strName, 1, 23)
+                            strName = Mid(strName, 1, 22)
                         Else
                             For j = 1 To (22 - Len(strName))
                                 strName = strName & " "
