@@ -1505,7 +1505,7 @@ L0:
                                 rname = rname & " "
                             Next rateint
                             format2 = Mid(strEvent(i), 68, 18)
-                            l = 18 - Len(rnum)
+                            l = 18 - Len(format2)
                             For rateint = 1 To l
                                 format2 = format2 & " "
                             Next rateint
@@ -1559,7 +1559,7 @@ L1:
                         rname = rname & " "
                     Next rateint
                     format2 = Mid(strEvent(i), 68, 18)
-                    l = 18 - Len(rnum)
+                    l = 18 - Len(format2)
                     For rateint = 1 To l
                         format2 = format2 & " "
                     Next rateint
