@@ -1677,6 +1677,7 @@ L1:
         ListBox2.Items.Item(iItem - 1) = strCurrentID
         ListBox2.SelectedIndex = iItem - 1
         bolSave = False
+        CountSecs()
         TextBox1.Select()
         TextBox1.SelectAll()
 
