@@ -48,6 +48,7 @@ Module Desk
             timer.Dispose()
         End Try
         Assert.That(pending, [Is].Empty, "dialogs that never came; answered: " & String.Join(" / ", seen))
+        Assert.That(seen.Where(Function(dialog) dialog.StartsWith("unexpected ")), [Is].Empty)
         Return seen
     End Function
 
@@ -99,6 +100,13 @@ Module Desk
         Return folder
     End Function
 
+    ''' <summary>Writes the lines to a file of that name in a new folder and returns its path.</summary>
+    Function WriteInput(ByVal name As String, ByVal ParamArray lines() As String) As String
+        Dim file As String = Path.Combine(NewFolder(), name)
+        System.IO.File.WriteAllLines(file, lines)
+        Return file
+    End Function
+
     ''' <summary>One ratings line in the .dat columns: last 1-25, first 26-50, school 51-53,
     ''' grade 55, ID 58-61, rating 63-66.</summary>
     Function RatingsLine(ByVal last As String, ByVal first As String, ByVal school As String, ByVal grade As String, ByVal id As Integer, ByVal rating As Integer) As String
@@ -106,3 +114,64 @@ Module Desk
     End Function
 
 End Module
+
+''' <summary>A fresh Form1 for each test, closed with every window it opened, and the steps that
+''' the tests share.</summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public MustInherit Class DeskFixture
+
+    Protected desk As Form1
+
+    <SetUp>
+    Public Sub StartDesk()
+        desk = OpenDesk()
+    End Sub
+
+    <TearDown>
+    Public Sub CloseDesk()
+        For Each other As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If other IsNot desk Then other.Dispose()
+        Next
+        desk.Dispose()
+    End Sub
+
+    ''' <summary>SMITH (row 0), LEESON (1), LEE (2) and DOE (3), ratings 1234, 1500, 850 and 600.</summary>
+    Protected Function RatingsFile(Optional ByVal smithRating As Integer = 1234) As String
+        Return WriteInput("rate.dat",
+            RatingsLine("SMITH", "JOHN", "ABC", "E", 123, smithRating),
+            RatingsLine("LEESON", "BOB", "ABC", "M", 1001, 1500),
+            RatingsLine("LEE", "AN", "XYZ", "B", 45, 850),
+            RatingsLine("DOE", "JANE", "QRS", "A", 77, 600))
+    End Function
+
+    Protected Sub LoadRatings()
+        Answer(AddressOf desk.getrate, RatingsFile() & "|Open")
+    End Sub
+
+    ''' <summary>Selects the ratings row and clicks "Add to Section n", answering any dialogs.</summary>
+    Protected Function AddPlayer(ByVal row As Integer, ByVal section As Integer, ByVal ParamArray answers() As String) As List(Of String)
+        desk.ListBox1.SelectedIndex = row
+        Return Answer(AddressOf DirectCast(desk.Controls("btnAdd" & section), Button).PerformClick, answers)
+    End Function
+
+    ''' <summary>An entry line: the names padded to 25 columns each, then columns 51-85.</summary>
+    Protected Shared Function Entry(ByVal last As String, ByVal first As String, ByVal rest As String) As String
+        Return last.PadRight(25) & first.PadRight(25) & rest
+    End Function
+
+    ''' <summary>Opens a registration file of these entries through File > Open; returns its path.</summary>
+    Protected Function OpenEntries(ByVal ParamArray lines() As String) As String
+        Dim saved As String = WriteInput("event.wrs", {CStr(lines.Length)}.Concat(lines).ToArray())
+        Answer(AddressOf desk.mnuOpen.PerformClick, saved & "|Open")
+        Return saved
+    End Function
+
+    Protected Function Entries() As String()
+        Return desk.ListBox2.Items.Cast(Of String)().ToArray()
+    End Function
+
+    Protected Function Count(ByVal section As Integer) As Integer
+        Return CInt(Mid(CStr(desk.ListBox3.Items(section)), 6))
+    End Function
+
+End Class
