@@ -170,6 +170,11 @@ Public MustInherit Class DeskFixture
         Return desk.ListBox2.Items.Cast(Of String)().ToArray()
     End Function
 
+    ''' <summary>Each entry as its last name (up to six letters) and its section, in list order.</summary>
+    Protected Function NamesWithSections() As String()
+        Return Entries().Select(Function(line) Left(line, 6).Trim() & Mid(line, 73, 1)).ToArray()
+    End Function
+
     Protected Function Count(ByVal section As Integer) As Integer
         Return CInt(Mid(CStr(desk.ListBox3.Items(section)), 6))
     End Function

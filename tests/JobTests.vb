@@ -68,7 +68,7 @@ Public Class JobTests
         PressEnter(desk.ListBox1)
         desk.ListBox1.SelectedIndex = 1
         PressEnter(desk.TextBox2)
-        Assert.That(Entries().Select(Function(line) Left(line, 6).Trim() & Mid(line, 73, 1)), [Is].EqualTo({"SMITH1", "LEE6", "DOE6", "LEESON6"}))
+        Assert.That(NamesWithSections(), [Is].EqualTo({"SMITH1", "LEE6", "DOE6", "LEESON6"}))
 
         desk.ListBox1.SelectedIndex = 0
         PressKey(desk.TextBox1, Keys.Down)
@@ -181,9 +181,9 @@ Public Class JobTests
 
         desk.btnSrtRate.PerformClick()
         desk.btnSrtSection.PerformClick()
-        Assert.That(Entries().Select(Function(line) Left(line, 6).Trim() & Mid(line, 73, 1)), [Is].EqualTo({"DOE1", "LEESON1", "LEE2", "SMITH2"}))
+        Assert.That(NamesWithSections(), [Is].EqualTo({"DOE1", "LEESON1", "LEE2", "SMITH2"}))
         desk.btnSrtSection.PerformClick()
-        Assert.That(Entries().Select(Function(line) Left(line, 6).Trim() & Mid(line, 73, 1)), [Is].EqualTo({"LEE2", "SMITH2", "DOE1", "LEESON1"}))
+        Assert.That(NamesWithSections(), [Is].EqualTo({"LEE2", "SMITH2", "DOE1", "LEESON1"}))
     End Sub
 
     <Test>
