@@ -1927,7 +1927,7 @@ L0:
         If ListBox1.Items.Count <= 0 Then Exit Sub
         ' With no selection, the second row is chosen.
         If ListBox1.SelectedIndex < 0 Then ListBox1.SelectedIndex = 1
-        Select Case e.KeyValue
+        Select Case e.KeyCode
             Case 38
                 i = ListBox1.SelectedIndex - 1
                 If i < 0 Then i = 0
@@ -1953,9 +1953,9 @@ L0:
 
                 ' Without Alt the digit is ordinary typing and must reach the box.
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
-                ' KeyValue 49-57 are the top-row digit keys, so subtracting 48 gives the section
+                ' KeyCode 49-57 are the top-row digit keys, so subtracting 48 gives the section
                 ' number 1-9.
-                j = e.KeyValue - 48
+                j = e.KeyCode - 48
                 Dim xx As Integer = ListBox1.SelectedIndex
                 If xx >= 0 Then
                     If ListBox2.Items.Count > 0 Then
@@ -2000,7 +2000,7 @@ L0:
 
         If ListBox1.Items.Count <= 0 Then Exit Sub
         If ListBox1.SelectedIndex < 0 Then ListBox1.SelectedIndex = 1
-        Select Case e.KeyValue
+        Select Case e.KeyCode
             Case 38
                 i = ListBox1.SelectedIndex - 1
                 If i < 0 Then i = 0
@@ -2023,7 +2023,7 @@ L0:
                 TextBox1.Text = ""
             Case 49 To 57
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
-                j = e.KeyValue - 48
+                j = e.KeyCode - 48
                 Dim xx As Integer = ListBox1.SelectedIndex
                 If xx >= 0 Then
                     If ListBox2.Items.Count > 0 Then
@@ -2067,7 +2067,7 @@ L0:
 
         If ListBox1.Items.Count <= 0 Then Exit Sub
         If ListBox1.SelectedIndex < 0 Then ListBox1.SelectedIndex = 1
-        Select Case e.KeyValue
+        Select Case e.KeyCode
             Case 38
                 i = ListBox1.SelectedIndex - 1
                 If i < 0 Then i = 0
@@ -2092,7 +2092,7 @@ L0:
                 TextBox1.Text = ""
             Case 49 To 57
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
-                j = e.KeyValue - 48
+                j = e.KeyCode - 48
                 Dim xx As Integer = ListBox1.SelectedIndex
                 If xx >= 0 Then
                     If ListBox2.Items.Count > 0 Then
