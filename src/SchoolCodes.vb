@@ -8,8 +8,8 @@ Option Explicit On
 Public Class SchoolCodes
     Dim i, j, iselect, intNumSchl As Integer
     ''' <summary>
-    ''' Entries are stored from index 1 up to intNumSchl, and index 0 is unused. The storage holds
-    ''' at most 1000 lines.
+    ''' Entries are stored from index 1 up to intNumSchl, and index 0 is unused. kwopen grows the
+    ''' storage when a file has more than 1000 lines.
     ''' </summary>
     Dim strAll(1000) As String
     Dim lef1 As Integer
@@ -63,6 +63,7 @@ L0:
                 strInput = LineInput(1)
                 ListBox1.Items.Add(strInput)
                 intNumSchl = intNumSchl + 1
+                If intNumSchl > UBound(strAll) Then ReDim Preserve strAll(intNumSchl + 1000)
                 strAll(intNumSchl) = strInput
             Catch ex As Exception
                 Exit Do
@@ -82,7 +83,7 @@ L0:
             For i = 1 To intNumSchl
                 ListBox1.Items.Add(strAll(i))
             Next i
-            ListBox1.SelectedIndex = 0
+            If intNumSchl > 0 Then ListBox1.SelectedIndex = 0
         Else
             lef1 = Len(TextBox1.Text)
             ' Only the typed text is upper-cased, so lines whose code is stored in lower case
@@ -121,16 +122,15 @@ L0:
             For i = 1 To intNumSchl
                 ListBox1.Items.Add(strAll(i))
             Next i
-            ListBox1.SelectedIndex = 0
+            If intNumSchl > 0 Then ListBox1.SelectedIndex = 0
         Else
             lef1 = Len(TextBox2.Text)
             strSelect = UCase(TextBox2.Text)
             For i = 1 To intNumSchl
                 ' The name is everything after the first 5 characters. For example, a 20-character
-                ' line gives k = 15, covering characters 6 to 20. A line shorter than 5 characters
-                ' gives a negative length, which Mid rejects, and the error message below is
-                ' shown.
-                k = Len(strAll(i)) - 5
+                ' line gives k = 15, covering characters 6 to 20. A line of 5 characters or fewer
+                ' gives k = 0 and an empty name.
+                k = Math.Max(Len(strAll(i)) - 5, 0)
                 strSchool = UCase(Mid(strAll(i), 6, k))
                 ' Names shorter than the typed text cannot match, so they are skipped before
                 ' taking the prefix.

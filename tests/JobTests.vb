@@ -264,14 +264,18 @@ Public Class JobTests
 
     <Test>
     Public Sub SchoolCodesListNarrowsByCodeAndByName()
-        Dim codes As String = WriteInput("allcodes.txt", "ABC  Abbot Hill Elementary", "ABD  Spring Valley Middle", "XYZ  Spruce Academy")
+        Dim fillers = Enumerable.Range(1, 998).Select(Function(k) "FIL  Filler School " & k)
+        Dim codes As String = WriteInput("allcodes.txt", {"ABC  Abbot Hill Elementary", "ABD  Spring Valley Middle", "XYZ  Spruce Academy", ""}.Concat(fillers).Concat({"ZZZ  Zenith Academy"}).ToArray())
         Answer(AddressOf desk.mnuAllcodes.PerformClick, codes & "|Open")
         Dim list As SchoolCodes = Application.OpenForms.OfType(Of SchoolCodes)().Single()
-        Assert.That(list.ListBox1.Items.Count, [Is].EqualTo(3))
-        list.TextBox1.Text = "ab"
-        Assert.That(list.ListBox1.Items.Cast(Of String)().Select(Function(line) Left(line, 3)), [Is].EqualTo({"ABC", "ABD"}))
-        list.TextBox2.Text = "spr"
-        Assert.That(list.ListBox1.Items.Cast(Of String)().Select(Function(line) Left(line, 3)), [Is].EqualTo({"ABD", "XYZ"}))
+        Assert.That(list.ListBox1.Items.Count, [Is].EqualTo(1003))
+        Dim shown = Function() list.ListBox1.Items.Cast(Of String)().Select(Function(line) Left(line, 3))
+        Answer(Sub() list.TextBox1.Text = "ab")
+        Assert.That(shown(), [Is].EqualTo({"ABC", "ABD"}))
+        Answer(Sub() list.TextBox2.Text = "spr")
+        Assert.That(shown(), [Is].EqualTo({"ABD", "XYZ"}), "a blank line is no error")
+        Answer(Sub() list.TextBox1.Text = "zz")
+        Assert.That(shown(), [Is].EqualTo({"ZZZ"}), "lines past the 1000th are kept")
     End Sub
 
     <Test>
