@@ -810,18 +810,21 @@ L0:
             Else
                 i = MessageBox.Show("Do you want to save before opening a new file?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
                 If i = DialogResult.Cancel Then Exit Sub
-                If i <> DialogResult.No Then Save()
+                If i <> DialogResult.No Then
+                    Save()
+                    If Not bolSave Then Exit Sub
+                End If
 
             End If
         End If
 
-        ListBox2.Items.Clear()
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.Title = "Open Existing Registration File"
         Dim strFilter As String = "NORVEREL Reg. File (*.wrs)|*.wrs|All Files (*.*)|*.*"
         OpenFileDialog1.Filter = strFilter
         OpenFileDialog1.FilterIndex = 1
         If OpenFileDialog1.ShowDialog() <> DialogResult.Cancel Then strFiname = OpenFileDialog1.FileName Else Exit Sub
+        ListBox2.Items.Clear()
         FileOpen(1, strFiname, OpenMode.Input)
         ' Input reads the count written by Save. LineInput then takes each entry line whole, so
         ' the column spacing is kept.
@@ -835,6 +838,8 @@ L0:
         CountSecs()
         Exit Sub
 L0:
+        FileClose(1)
+        CountSecs()
         MessageBox.Show("There was an error in the Open file routine.  Most likely cause is a bad filename.", "Open Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     End Sub
@@ -844,12 +849,16 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Yes saves first, No discards the list, and Cancel leaves it alone.
+    ''' Yes saves first and keeps the list when no file was written, No discards the list, and
+    ''' Cancel leaves it alone.
     ''' </summary>
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
         i = MessageBox.Show("This will erase all current work.  Do you want to save first?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
         If i = DialogResult.Cancel Then Exit Sub
-        If i <> DialogResult.No Then Save()
+        If i <> DialogResult.No Then
+            Save()
+            If Not bolSave Then Exit Sub
+        End If
         ListBox2.Items.Clear()
         CountSecs()
 

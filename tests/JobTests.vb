@@ -204,6 +204,14 @@ Public Class JobTests
         Assert.That(Entries(), [Is].EqualTo(System.IO.File.ReadAllLines(saved).Skip(1)))
         Assert.That(Count(3), [Is].EqualTo(2))
         Assert.That(desk.lblTotIn.Text, [Is].EqualTo("No. In =     1"))
+
+        Dim shortFile As String = WriteInput("short.wrs", " 3 ", Entry("LEE", "AN", "XYZ B    45  850      5     X     -"))
+        Dim asked As List(Of String) = Answer(AddressOf desk.mnuOpen.PerformClick, "No", shortFile & "|Open", "OK")
+        Assert.That(asked.Last(), Does.StartWith("Open Error: "), "fewer lines than the count")
+        Assert.That({Count(3), Count(5)}, [Is].EqualTo({0, 1}))
+        Dim file As String = Path.Combine(NewFolder(), "event.wrs")
+        Answer(AddressOf desk.mnuSave.PerformClick, file & "|Save")
+        Assert.That(System.IO.File.ReadAllLines(file), [Is].EqualTo({" 1 "}.Concat(Entries())), "the failed open left no file open")
     End Sub
 
     <Test>
@@ -212,6 +220,8 @@ Public Class JobTests
         AddPlayer(0, 1)
         Answer(AddressOf desk.mnuNew.PerformClick, "Cancel")
         Assert.That(Entries().Length, [Is].EqualTo(1))
+        Answer(AddressOf desk.mnuNew.PerformClick, "Yes", "Cancel")
+        Assert.That(Entries().Length, [Is].EqualTo(1), "a cancelled save keeps the list")
         Dim asked As List(Of String) = Answer(AddressOf desk.mnuNew.PerformClick, "No")
         Assert.That(asked.Single(), Does.StartWith("Warning: This will erase all current work."))
         Assert.That(Entries(), [Is].Empty)
