@@ -536,9 +536,13 @@ L0:
         For j = 1 To l
             strFname = strFname & " "
         Next
-        ' With a three-letter school code the parts add up to 72 columns: 25 + 25 + 3 + 1 + 1 + 2
-        ' + 4 + 2 + 1 + 8, so the section lands in column 73. ID "   0" and rating "0" mark an
-        ' unrated player.
+        l = 3 - Len(strSchool)
+        For j = 1 To l
+            strSchool = strSchool & " "
+        Next
+        ' With the school code padded to three letters the parts add up to 72 columns: 25 + 25 + 3
+        ' + 1 + 1 + 2 + 4 + 2 + 1 + 8, so the section lands in column 73. ID "   0" and rating "0"
+        ' mark an unrated player.
         strCurrentID = strLname & strFname & strSchool & " " & strGrade & "  " & strID & "  " & strRate & "        " & strSection & "     -     -"
         strCurrentID = UCase(strCurrentID)
         ListBox2.Items.Add(strCurrentID)
@@ -1806,7 +1810,8 @@ L0:
             End If
             lx = "0"
             ' lx starts at "0" so the prompt shows at least once. An empty answer abandons the
-            ' entry.
+            ' entry, and an answer that is not a number goes to L2 and cancels it.
+            On Error GoTo L2
             While Asc(lx) < 49 Or (CDbl(lx)) > 57
                 lx = InputBox("Enter New Player Section (1-9)", "Add New Player", "")
                 If Len(lx) = 0 Then Exit Sub
@@ -1831,6 +1836,9 @@ L0:
             TextBox1.SelectAll()
             CountSecs()
         End If
+        Exit Sub
+L2:
+        MessageBox.Show("There has been an error in the data you have tried to enter.  Entry has been cancelled.  Try again.", "New Player Data Entry Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
     ''' <summary>

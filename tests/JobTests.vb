@@ -102,6 +102,9 @@ Public Class JobTests
         Assert.That(asked, [Is].EqualTo({"Add New Player: "}))
         Assert.That(Entries(), [Is].EqualTo({Entry("NEWMAN", "AL", "ABC E     0  0        4     -     -")}))
         Assert.That(Count(4), [Is].EqualTo(1))
+        asked = Answer(Sub() PressEnter(desk.TextBox1), "x|OK", "OK")
+        Assert.That(asked.Last(), Does.StartWith("New Player Data Entry Error: "), "a section that is no number cancels")
+        Assert.That(Entries().Length, [Is].EqualTo(1))
     End Sub
 
     <Test>
@@ -110,6 +113,9 @@ Public Class JobTests
         Answer(AddressOf desk.btnAddNew.PerformClick, "OK", "Al|OK", "abc|OK", "e|OK", "4|OK")
         Assert.That(Entries(), [Is].EqualTo({Entry("NEWMAN", "AL", "ABC E     0  0        4     -     -")}))
         Assert.That(Count(4), [Is].EqualTo(1))
+        Answer(AddressOf desk.btnAddNew.PerformClick, "Park|OK", "Sue|OK", "ab|OK", "c|OK", "4|OK")
+        Assert.That(Entries()(1), [Is].EqualTo(Entry("PARK", "SUE", "AB  C     0  0        4     -     -")), "a short school code is padded")
+        Assert.That(Count(4), [Is].EqualTo(2))
     End Sub
 
     <Test>
