@@ -1438,7 +1438,6 @@ L0:
 
         ' Until the file is open, an error means the dialog or the file failed, and it goes to L1.
         On Error GoTo L1
-        ListBox1.Items.Clear()
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.Title = "Get Ratings File from Disk"
         Dim strFilter As String = "Ratings Database (*.dat)|*.dat|All Files (*.*)|*.*"
@@ -1446,6 +1445,7 @@ L0:
         OpenFileDialog1.FilterIndex = 1
 
         If OpenFileDialog1.ShowDialog() <> DialogResult.Cancel Then strRateFiname = OpenFileDialog1.FileName Else Exit Sub
+        ListBox1.Items.Clear()
         FileOpen(1, strRateFiname, OpenMode.Input)
         intNumRate = 0
         intNumSelect = 0
