@@ -166,6 +166,13 @@ Public MustInherit Class DeskFixture
         Return saved
     End Function
 
+    ''' <summary>Saves the list through File > Save to a new file; returns its path.</summary>
+    Protected Function SaveEntries() As String
+        Dim file As String = Path.Combine(NewFolder(), "event.wrs")
+        Answer(AddressOf desk.mnuSave.PerformClick, file & "|Save")
+        Return file
+    End Function
+
     Protected Function Entries() As String()
         Return desk.ListBox2.Items.Cast(Of String)().ToArray()
     End Function

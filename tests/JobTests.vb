@@ -197,8 +197,7 @@ Public Class JobTests
         LoadRatings()
         AddPlayer(0, 1)
         AddPlayer(3, 2)
-        Dim file As String = Path.Combine(NewFolder(), "event.wrs")
-        Answer(AddressOf desk.mnuSave.PerformClick, file & "|Save")
+        Dim file As String = SaveEntries()
         Assert.That(System.IO.File.ReadAllLines(file), [Is].EqualTo({" 2 "}.Concat(Entries())))
     End Sub
 
@@ -215,8 +214,7 @@ Public Class JobTests
         Dim asked As List(Of String) = Answer(AddressOf desk.mnuOpen.PerformClick, "No", shortFile & "|Open", "OK")
         Assert.That(asked.Last(), Does.StartWith("Open Error: "), "fewer lines than the count")
         Assert.That({Count(3), Count(5)}, [Is].EqualTo({0, 1}))
-        Dim file As String = Path.Combine(NewFolder(), "event.wrs")
-        Answer(AddressOf desk.mnuSave.PerformClick, file & "|Save")
+        Dim file As String = SaveEntries()
         Assert.That(System.IO.File.ReadAllLines(file), [Is].EqualTo({" 1 "}.Concat(Entries())), "the failed open left no file open")
     End Sub
 
