@@ -799,7 +799,7 @@ L0:
     End Sub
 
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
+    Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
         Dim runover As Boolean
         Dim numlines As Object
         Dim datarowstr As Object
@@ -848,7 +848,7 @@ L0:
 
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave.Click
+    Private Sub mnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave.Click
         Save()
     End Sub
 
@@ -856,7 +856,7 @@ L0:
     ''' Yes saves first and keeps the list when no file was written, No discards the list, and
     ''' Cancel leaves it alone.
     ''' </summary>
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
+    Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
         i = MessageBox.Show("This will erase all current work.  Do you want to save first?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
         If i = DialogResult.Cancel Then Exit Sub
         If i <> DialogResult.No Then
@@ -883,7 +883,7 @@ L0:
 
     End Sub
 
-    Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
 
         Quit()
 
@@ -903,7 +903,7 @@ L0:
 
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExportWin.Click
+    Private Sub mnuExportWin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExportWin.Click
         ExportWin()
     End Sub
 
@@ -915,7 +915,7 @@ L0:
         ExportDOS()
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExportDOS.Click
+    Private Sub mnuExportDOS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExportDOS.Click
         ExportDOS()
     End Sub
 
@@ -1591,7 +1591,7 @@ L1:
     End Sub
 
 
-    Private Sub MenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGetRatings.Click
+    Private Sub mnuGetRatings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGetRatings.Click
         getrate()
 
     End Sub
