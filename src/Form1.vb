@@ -800,18 +800,15 @@ L0:
 
 
     Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
-        Dim runover As Boolean
         Dim numlines As Object
         Dim datarowstr As Object
-        runover = True
 
         On Error GoTo L0
 
         If ListBox2.Items.Count > 0 Then
-            ' runover is True, so the prompt appears only when the list has entries and has
-            ' changed since the last save.
-            If bolSave = runover Then
-            Else
+            ' The prompt appears only when the list has entries and has changed since the last
+            ' save.
+            If Not bolSave Then
                 i = MessageBox.Show("Do you want to save before opening a new file?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
                 If i = DialogResult.Cancel Then Exit Sub
                 If i <> DialogResult.No Then
@@ -872,9 +869,7 @@ L0:
     ''' Cancel keeps the program running, Yes saves first, and No exits without saving.
     ''' </summary>
     Public Sub Quit()
-        Dim runover As Boolean
-        runover = True
-        If bolSave <> runover Then
+        If Not bolSave Then
             i = MessageBox.Show("Do you want to save before quitting?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
             If i = DialogResult.Cancel Then Exit Sub
             If i <> DialogResult.No Then Save()
@@ -893,10 +888,7 @@ L0:
     ''' The prompt offers only Yes and No, so the close goes ahead whatever is chosen.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
-        Dim runover As Boolean
-        runover = True
-
-        If bolSave <> runover Then
+        If Not bolSave Then
             i = MessageBox.Show("Do you want to save before closing?", "Exiting Program", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
             If i <> DialogResult.No Then Save()
         End If
