@@ -1721,8 +1721,7 @@ L0:
         Dim d As String
         Dim start1 As Integer
         Dim start2 As Integer
-        Dim myas As String = e.KeyChar
-        If Asc(myas) <> 13 Then Exit Sub
+        If e.KeyChar <> ControlChars.Cr Then Exit Sub
         Dim iselect As Integer
         Dim lx As String
         Dim lreg As Integer
@@ -1737,7 +1736,7 @@ L0:
         icnt = 0
         For i = 1 To lreg
             d = Mid(strSelect, i, 1)
-            If Asc(d) = 44 Then
+            If d = "," Then
                 icnt = icnt + 1
                 If icnt > 2 Then Exit Sub
                 If icnt = 1 Then
@@ -1839,9 +1838,8 @@ L2:
     ''' </summary>
     Private Sub ListBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ListBox1.KeyPress
 
-        Dim myas As String = e.KeyChar
         Dim isel As Integer
-        If Asc(myas) <> 13 Then Exit Sub
+        If e.KeyChar <> ControlChars.Cr Then Exit Sub
         isel = ListBox1.SelectedIndex
 
         If isel < 0 Then Exit Sub
@@ -1883,9 +1881,8 @@ L2:
         'Determine if an Enter key is pressed
         'Then do the same as if add button is pressed
         'Otherwise, normal behavior
-        Dim myas As String = e.KeyChar
         Dim isel As Integer
-        If Asc(myas) <> 13 Then Exit Sub
+        If e.KeyChar <> ControlChars.Cr Then Exit Sub
         isel = ListBox1.SelectedIndex
 
         If isel < 0 Then Exit Sub
@@ -1926,45 +1923,45 @@ L2:
     ''' </summary>
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         Dim xxx As String
-        If e.KeyValue = 116 Then
+        If e.KeyValue = Keys.F5 Then
             ListBox1.Select()
             Exit Sub
         End If
 
-        If e.KeyValue = 112 Then help()
+        If e.KeyValue = Keys.F1 Then help()
 
         If ListBox1.Items.Count <= 0 Then Exit Sub
         ' With no selection, the second row is chosen.
         If ListBox1.SelectedIndex < 0 Then ListBox1.SelectedIndex = 1
         Select Case e.KeyCode
-            Case 38
+            Case Keys.Up
                 i = ListBox1.SelectedIndex - 1
                 If i < 0 Then i = 0
                 ListBox1.SelectedIndex = i
                 ' Keeps the caret at the end so that further typing extends the filter.
                 TextBox2.SelectionStart = Len(TextBox2.Text)
-            Case 40
+            Case Keys.Down
                 i = ListBox1.SelectedIndex + 1
                 If i > ListBox1.Items.Count - 1 Then i = ListBox1.Items.Count - 1
                 ListBox1.SelectedIndex = i
-            Case 33
+            Case Keys.PageUp
                 i = ListBox1.SelectedIndex - 12
                 If i < 0 Then i = 0
                 ListBox1.SelectedIndex = i
                 TextBox2.SelectionStart = Len(TextBox2.Text)
-            Case 34
+            Case Keys.PageDown
                 i = ListBox1.SelectedIndex + 12
                 If i > ListBox1.Items.Count - 1 Then i = ListBox1.Items.Count - 1
                 ListBox1.SelectedIndex = i
-            Case 46
+            Case Keys.Delete
                 TextBox1.Text = ""
-            Case 49 To 57
+            Case Keys.D1 To Keys.D9
 
                 ' Without Alt the digit is ordinary typing and must reach the box.
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
-                ' KeyCode 49-57 are the top-row digit keys, so subtracting 48 gives the section
-                ' number 1-9.
-                j = e.KeyCode - 48
+                ' Keys.D1 to Keys.D9 are the top-row digit keys, so subtracting Keys.D0 gives the
+                ' section number 1-9.
+                j = e.KeyCode - Keys.D0
                 Dim xx As Integer = ListBox1.SelectedIndex
                 If xx >= 0 Then
                     If ListBox2.Items.Count > 0 Then
@@ -2000,39 +1997,39 @@ L2:
 
         Dim xxx As String
 
-        If e.KeyValue = 116 Then
+        If e.KeyValue = Keys.F5 Then
             TextBox2.Select()
             Exit Sub
         End If
 
-        If e.KeyValue = 112 Then help()
+        If e.KeyValue = Keys.F1 Then help()
 
         If ListBox1.Items.Count <= 0 Then Exit Sub
         If ListBox1.SelectedIndex < 0 Then ListBox1.SelectedIndex = 1
         Select Case e.KeyCode
-            Case 38
+            Case Keys.Up
                 i = ListBox1.SelectedIndex - 1
                 If i < 0 Then i = 0
                 ListBox1.SelectedIndex = i
                 TextBox1.SelectionStart = TextBox1.TextLength
-            Case 40
+            Case Keys.Down
                 i = ListBox1.SelectedIndex + 1
                 If i > ListBox1.Items.Count - 1 Then i = ListBox1.Items.Count - 1
                 ListBox1.SelectedIndex = i
-            Case 33
+            Case Keys.PageUp
                 i = ListBox1.SelectedIndex - 12
                 If i < 0 Then i = 0
                 ListBox1.SelectedIndex = i
                 TextBox1.SelectionStart = Len(TextBox1.Text)
-            Case 34
+            Case Keys.PageDown
                 i = ListBox1.SelectedIndex + 12
                 If i > ListBox1.Items.Count - 1 Then i = ListBox1.Items.Count - 1
                 ListBox1.SelectedIndex = i
-            Case 46
+            Case Keys.Delete
                 TextBox1.Text = ""
-            Case 49 To 57
+            Case Keys.D1 To Keys.D9
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
-                j = e.KeyCode - 48
+                j = e.KeyCode - Keys.D0
                 Dim xx As Integer = ListBox1.SelectedIndex
                 If xx >= 0 Then
                     If ListBox2.Items.Count > 0 Then
@@ -2068,40 +2065,40 @@ L2:
 
         Dim xxx As String
 
-        If e.KeyValue = 116 Then
+        If e.KeyValue = Keys.F5 Then
             ListBox2.Select()
             Exit Sub
         End If
-        If e.KeyValue = 112 Then help()
+        If e.KeyValue = Keys.F1 Then help()
 
         If ListBox1.Items.Count <= 0 Then Exit Sub
         If ListBox1.SelectedIndex < 0 Then ListBox1.SelectedIndex = 1
         Select Case e.KeyCode
-            Case 38
+            Case Keys.Up
                 i = ListBox1.SelectedIndex - 1
                 If i < 0 Then i = 0
                 ListBox1.SelectedIndex = i
                 TextBox1.SelectionStart = Len(TextBox1.Text)
                 TextBox2.SelectionStart = Len(TextBox2.Text)
-            Case 40
+            Case Keys.Down
                 i = ListBox1.SelectedIndex + 1
                 If i > ListBox1.Items.Count - 1 Then i = ListBox1.Items.Count - 1
                 ListBox1.SelectedIndex = i
-            Case 33
+            Case Keys.PageUp
                 i = ListBox1.SelectedIndex - 12
                 If i < 0 Then i = 0
                 ListBox1.SelectedIndex = i
                 TextBox1.SelectionStart = Len(TextBox1.Text)
                 TextBox2.SelectionStart = Len(TextBox2.Text)
-            Case 34
+            Case Keys.PageDown
                 i = ListBox1.SelectedIndex + 12
                 If i > ListBox1.Items.Count - 1 Then i = ListBox1.Items.Count - 1
                 ListBox1.SelectedIndex = i
-            Case 46
+            Case Keys.Delete
                 TextBox1.Text = ""
-            Case 49 To 57
+            Case Keys.D1 To Keys.D9
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
-                j = e.KeyCode - 48
+                j = e.KeyCode - Keys.D0
                 Dim xx As Integer = ListBox1.SelectedIndex
                 If xx >= 0 Then
                     If ListBox2.Items.Count > 0 Then
@@ -2135,12 +2132,12 @@ L2:
     ''' F5 returns focus to TextBox1, closing the cycle.
     ''' </summary>
     Private Sub ListBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListBox2.KeyDown
-        If e.KeyValue = 116 Then
+        If e.KeyValue = Keys.F5 Then
             TextBox1.Select()
             Exit Sub
         End If
 
-        If e.KeyValue = 112 Then help()
+        If e.KeyValue = Keys.F1 Then help()
 
     End Sub
 End Class
