@@ -1723,7 +1723,7 @@ L0:
         Dim start2 As Integer
         If e.KeyChar <> ControlChars.Cr Then Exit Sub
         Dim iselect As Integer
-        Dim lx As String
+        Dim strSection As String
         Dim lreg As Integer
         ' These locals hide the form fields iselect and icnt. Here icnt counts commas, not section
         ' entries.
@@ -1764,11 +1764,11 @@ L0:
             ' repeated Enter presses fill one section.
             If ListBox2.Items.Count > 0 Then
                 ListBox2.SelectedIndex = ListBox2.Items.Count - 1
-                lx = Mid(ListBox2.SelectedItem, 73, 1)
+                strSection = Mid(ListBox2.SelectedItem, 73, 1)
             Else
-                lx = "1"
+                strSection = "1"
             End If
-            strCurrentID = ListBox1.SelectedItem & "     " & lx & "     -     -"
+            strCurrentID = ListBox1.SelectedItem & "     " & strSection & "     -     -"
             ListBox2.Items.Add(strCurrentID)
             ListBox2.SelectedIndex = ListBox2.Items.Count - 1
             bolSave = False
@@ -1799,13 +1799,13 @@ L0:
                 MessageBox.Show("Please enter a single digit letter code for Grade (i.e.; A=K, B=1, C=2, D=3...etc.", "Error on Grade", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            lx = "0"
-            ' lx starts at "0" so the prompt shows at least once. An empty answer abandons the
-            ' entry, and an answer that is not a number goes to L2 and cancels it.
+            strSection = "0"
+            ' strSection starts at "0" so the prompt shows at least once. An empty answer abandons
+            ' the entry, and an answer that is not a number goes to L2 and cancels it.
             On Error GoTo L2
-            While Asc(lx) < 49 Or (CDbl(lx)) > 57
-                lx = InputBox("Enter New Player Section (1-9)", "Add New Player", "")
-                If Len(lx) = 0 Then Exit Sub
+            While Asc(strSection) < 49 Or CDbl(strSection) > 57
+                strSection = InputBox("Enter New Player Section (1-9)", "Add New Player", "")
+                If Len(strSection) = 0 Then Exit Sub
             End While
 
             strID = "   0"
@@ -1819,7 +1819,7 @@ L0:
                 strFname = strFname & " "
             Next j
             ' Same 72-column build as btnAddNew_Click, so the section lands in column 73.
-            strCurrentID = strLname & strFname & strSchool & " " & strGrade & "  " & strID & "  " & strRate & "        " & lx & "     -     -"
+            strCurrentID = strLname & strFname & strSchool & " " & strGrade & "  " & strID & "  " & strRate & "        " & strSection & "     -     -"
             strCurrentID = UCase(strCurrentID)
             ListBox2.Items.Add(strCurrentID)
             ListBox2.SelectedIndex = ListBox2.Items.Count - 1
@@ -1855,16 +1855,16 @@ L2:
                 End If
             Next
         End If
-        Dim xy As String
+        Dim strSection As String
 
         If ListBox2.Items.Count > 0 Then
             ListBox2.SelectedIndex = ListBox2.Items.Count - 1
-            xy = Mid(ListBox2.SelectedItem, 73, 1)
+            strSection = Mid(ListBox2.SelectedItem, 73, 1)
         Else
-            xy = "1"
+            strSection = "1"
         End If
 
-        strCurrentID = ListBox1.SelectedItem & "     " & xy & "     -     -"
+        strCurrentID = ListBox1.SelectedItem & "     " & strSection & "     -     -"
         ListBox2.Items.Add(strCurrentID)
         ListBox2.SelectedIndex = ListBox2.Items.Count - 1
         bolSave = False
@@ -1900,14 +1900,14 @@ L2:
         End If
 
 
-        Dim xy As String
+        Dim strSection As String
         If ListBox2.Items.Count > 0 Then
             ListBox2.SelectedIndex = ListBox2.Items.Count - 1
-            xy = Mid(ListBox2.SelectedItem, 73, 1)
+            strSection = Mid(ListBox2.SelectedItem, 73, 1)
         Else
-            xy = "1"
+            strSection = "1"
         End If
-        strCurrentID = ListBox1.SelectedItem & "     " & xy & "     -     -"
+        strCurrentID = ListBox1.SelectedItem & "     " & strSection & "     -     -"
         ListBox2.Items.Add(strCurrentID)
         ListBox2.SelectedIndex = ListBox2.Items.Count - 1
         bolSave = False
@@ -1922,7 +1922,7 @@ L2:
     ''' to that section.
     ''' </summary>
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
-        Dim xxx As String
+        Dim strSection As String
         If e.KeyValue = Keys.F5 Then
             ListBox1.Select()
             Exit Sub
@@ -1962,8 +1962,8 @@ L2:
                 ' Keys.D1 to Keys.D9 are the top-row digit keys, so subtracting Keys.D0 gives the
                 ' section number 1-9.
                 j = e.KeyCode - Keys.D0
-                Dim xx As Integer = ListBox1.SelectedIndex
-                If xx >= 0 Then
+                Dim isel As Integer = ListBox1.SelectedIndex
+                If isel >= 0 Then
                     If ListBox2.Items.Count > 0 Then
                         strID = Mid(ListBox1.SelectedItem, 58, 4)
                         For i = 1 To ListBox2.Items.Count
@@ -1976,10 +1976,10 @@ L2:
                             End If
                         Next
                     End If
-                    xxx = Microsoft.VisualBasic.Right(j, 1)
+                    strSection = Microsoft.VisualBasic.Right(j, 1)
                 End If
 
-                strCurrentID = ListBox1.SelectedItem & "     " & xxx & "     -     -"
+                strCurrentID = ListBox1.SelectedItem & "     " & strSection & "     -     -"
                 ListBox2.Items.Add(strCurrentID)
                 ListBox2.SelectedIndex = ListBox2.Items.Count - 1
                 bolSave = False
@@ -1995,7 +1995,7 @@ L2:
     ''' </summary>
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
 
-        Dim xxx As String
+        Dim strSection As String
 
         If e.KeyValue = Keys.F5 Then
             TextBox2.Select()
@@ -2030,8 +2030,8 @@ L2:
             Case Keys.D1 To Keys.D9
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
                 j = e.KeyCode - Keys.D0
-                Dim xx As Integer = ListBox1.SelectedIndex
-                If xx >= 0 Then
+                Dim isel As Integer = ListBox1.SelectedIndex
+                If isel >= 0 Then
                     If ListBox2.Items.Count > 0 Then
                         strID = Mid(ListBox1.SelectedItem, 58, 4)
                         For i = 1 To ListBox2.Items.Count
@@ -2044,10 +2044,10 @@ L2:
                             End If
                         Next
                     End If
-                    xxx = Microsoft.VisualBasic.Right(j, 1)
+                    strSection = Microsoft.VisualBasic.Right(j, 1)
                 End If
 
-                strCurrentID = ListBox1.SelectedItem & "     " & xxx & "     -     -"
+                strCurrentID = ListBox1.SelectedItem & "     " & strSection & "     -     -"
                 ListBox2.Items.Add(strCurrentID)
                 ListBox2.SelectedIndex = ListBox2.Items.Count - 1
                 bolSave = False
@@ -2063,7 +2063,7 @@ L2:
     ''' </summary>
     Private Sub ListBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListBox1.KeyDown
 
-        Dim xxx As String
+        Dim strSection As String
 
         If e.KeyValue = Keys.F5 Then
             ListBox2.Select()
@@ -2099,8 +2099,8 @@ L2:
             Case Keys.D1 To Keys.D9
                 If (Control.ModifierKeys And Keys.Alt) <> Keys.Alt Then Exit Sub
                 j = e.KeyCode - Keys.D0
-                Dim xx As Integer = ListBox1.SelectedIndex
-                If xx >= 0 Then
+                Dim isel As Integer = ListBox1.SelectedIndex
+                If isel >= 0 Then
                     If ListBox2.Items.Count > 0 Then
                         strID = Mid(ListBox1.SelectedItem, 58, 4)
                         For i = 1 To ListBox2.Items.Count
@@ -2113,10 +2113,10 @@ L2:
                             End If
                         Next
                     End If
-                    xxx = Microsoft.VisualBasic.Right(j, 1)
+                    strSection = Microsoft.VisualBasic.Right(j, 1)
                 End If
 
-                strCurrentID = ListBox1.SelectedItem & "     " & xxx & "     -     -"
+                strCurrentID = ListBox1.SelectedItem & "     " & strSection & "     -     -"
                 ListBox2.Items.Add(strCurrentID)
                 ListBox2.SelectedIndex = ListBox2.Items.Count - 1
                 bolSave = False
