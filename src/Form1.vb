@@ -1448,7 +1448,7 @@ L0:
         ' set above sends that to L0, which is the normal finish. Any other read error ends the
         ' load the same way and keeps the lines read so far. So does a file longer than the 9000
         ' slots of strAll.
-        Do While (1)
+        Do
             rateline = LineInput(1)
             ' Columns 1-61 of the file line are kept as they are and supply name, school, grade
             ' and ID at the positions the rest of the class reads.
